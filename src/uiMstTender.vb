@@ -244,7 +244,7 @@ Partial Public Class uiMstTender
 
         Me.obj_Tender_id.DataBindings.Add(New Binding("Text", tbl_MstTender_Temp, "tender_id")) ' -> .NET 2.0
         Me.obj_Tender_name.DataBindings.Add(New Binding("Text", tbl_MstTender_Temp, "tender_name")) ' -> .NET 2.0
-        Me.obj_Tender_date.DataBindings.Add(New Binding("Text", tbl_MstTender_Temp, "tender_date")) ' -> .NET 2.0
+        Me.obj_Tender_date.DataBindings.Add(New Binding("Value", tbl_MstTender_Temp, "tender_date")) ' -> .NET 2.0
         Me.obj_Tender_descr.DataBindings.Add(New Binding("Text", tbl_MstTender_Temp, "tender_descr")) ' -> .NET 2.0
 
         Me.obj_Tender_idr.DataBindings.Add(New Binding("Text", tbl_MstTender_Temp, "tender_idr", True, DataSourceUpdateMode.OnPropertyChanged, 0, "#,##0.00")) ' -> .NET 2.0
@@ -489,8 +489,31 @@ Partial Public Class uiMstTender
     End Function
 
     Private Function uiMstTender_Print() As Boolean
+        Dim document As New System.Drawing.Printing.PrintDocument
+        document.DocumentName = mUiName
+        AddHandler document.PrintPage, AddressOf uiMstTender_PrintPage
 
+        Dim preview As New PrintPreviewDialog
+        preview.Document = document
+        preview.ShowDialog(Me)
+        Return True
     End Function
+
+    Private Sub uiMstTender_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+        Dim labels() As Label = {lbl_Tender_id, Label2, lbl_Tender_date, lbl_Project_id, Label1, Label7, Label4, Label6, Label5, Label3}
+        Dim values() As String = {obj_Tender_id.Text, obj_Tender_name.Text, obj_Tender_date.Text, obj_Project_id.Text & " " & obj_project_name.Text, _
+            obj_strukturunit_id.Text, obj_Currency_id.Text, obj_Tender_idr.Text, obj_Tender_Foreign.Text, obj_Tender_Foreignrate.Text, obj_Tender_descr.Text}
+        Dim printFont As New Font(Me.Font.FontFamily, 10)
+        Dim y As Single = e.MarginBounds.Top
+
+        e.Graphics.DrawString(mUiName, New Font(Me.Font.FontFamily, 14, FontStyle.Bold), Brushes.Black, e.MarginBounds.Left, y)
+        y += 40
+        For i As Integer = 0 To labels.Length - 1
+            e.Graphics.DrawString(labels(i).Text, printFont, Brushes.Black, e.MarginBounds.Left, y)
+            e.Graphics.DrawString(values(i), printFont, Brushes.Black, e.MarginBounds.Left + 120, y)
+            y += 24
+        Next
+    End Sub
 
     Private Function uiMstTender_Delete() As Boolean
         Dim strDlgRes As String = ""
@@ -1015,6 +1038,11 @@ Partial Public Class uiMstTender
 
             pnl_record.Visible = False
 
+            DataFill(tbl_MstStrukturunit, "adm03_MstStrukturunit_Select", "", _CHANNEL)
+            obj_strukturunit_id.DataSource = tbl_MstStrukturunit
+            obj_strukturunit_id.ValueMember = "strukturunit_id"
+            obj_strukturunit_id.DisplayMember = "strukturunit_id"
+
 
         Catch Ex As Exception
 
@@ -1224,8 +1252,8 @@ Partial Public Class uiMstTender
         bntotalPages.Enabled = True
         bnRefresh.Enabled = True
 
-        If bnList.Items("bnPage").Text = 0 Then
-            bnList.Items("bnPage").Text = 1
+        If bnList.Items("bnpage").Text = 0 Then
+            bnList.Items("bnpage").Text = 1
         End If
 
         If CInt(bntotalPages.Text) = CInt(bnpage.Text) Then
