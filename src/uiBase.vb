@@ -102,9 +102,12 @@ Partial Public Class uiBase
     End Sub
 
     ''' <summary>
-    ''' Mono's Binding drops the formattingEnabled its constructor is given, and parses a formatted number such as
-    ''' "1,500.00" with the type's converter, which refuses it. As .NET does, each binding made with a format
-    ''' string is formatted, and parses numbers with their group separators.
+    ''' Mono's binding differs from .NET's where the screen's bindings meet it. A freshly bound row reads as changed:
+    ''' its CurrencyManager begins an edit of the row as soon as it is bound, and showing a value writes it straight
+    ''' back. Its Binding drops the formattingEnabled its constructor is given and parses a formatted number such as
+    ''' "1,500.00" with the type's converter, which refuses it. As in .NET, a row that has just been bound is neither
+    ''' being edited nor changed, and a binding made with a format string is formatted and parses numbers with their
+    ''' group separators.
     ''' </summary>
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
         WatchBindings(Me)
@@ -113,17 +116,32 @@ Partial Public Class uiBase
 
     Private Sub WatchBindings(ByVal parent As Control)
         For Each child As Control In parent.Controls
+            AddHandler child.DataBindings.CollectionChanging, AddressOf DataBindings_CollectionChanging
             AddHandler child.DataBindings.CollectionChanged, AddressOf DataBindings_CollectionChanged
             WatchBindings(child)
         Next
     End Sub
 
-    Private Sub DataBindings_CollectionChanged(ByVal sender As Object, ByVal e As System.ComponentModel.CollectionChangeEventArgs)
+    Private Sub DataBindings_CollectionChanging(ByVal sender As Object, ByVal e As System.ComponentModel.CollectionChangeEventArgs)
         Dim item As Binding = TryCast(e.Element, Binding)
-        If e.Action = System.ComponentModel.CollectionChangeAction.Add AndAlso item IsNot Nothing AndAlso item.FormatString <> "" Then
+        If e.Action = System.ComponentModel.CollectionChangeAction.Add AndAlso item IsNot Nothing AndAlso item.FormatString <> "" AndAlso Not item.FormattingEnabled Then
             AddHandler item.Parse, AddressOf Binding_Parse
             item.FormattingEnabled = True
         End If
+    End Sub
+
+    Private Sub DataBindings_CollectionChanged(ByVal sender As Object, ByVal e As System.ComponentModel.CollectionChangeEventArgs)
+        Dim item As Binding = TryCast(e.Element, Binding)
+        If e.Action <> System.ComponentModel.CollectionChangeAction.Add OrElse item Is Nothing OrElse item.BindingManagerBase Is Nothing _
+           OrElse item.BindingManagerBase.Position < 0 Then Exit Sub
+        Dim view As DataRowView = TryCast(item.BindingManagerBase.Current, DataRowView)
+        If view Is Nothing OrElse view.IsNew Then Exit Sub
+        If view.IsEdit Then view.CancelEdit()
+        If view.Row.RowState <> DataRowState.Modified Then Exit Sub
+        For Each column As DataColumn In view.Row.Table.Columns
+            If Not view.Row(column, DataRowVersion.Original).Equals(view.Row(column)) Then Exit Sub
+        Next
+        view.Row.RejectChanges()
     End Sub
 
     Private Sub Binding_Parse(ByVal sender As Object, ByVal e As ConvertEventArgs)

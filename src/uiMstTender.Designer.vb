@@ -163,10 +163,6 @@ Partial Class uiMstTender
         Me.bnList.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.bnList.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.bnMoveFirstItem, Me.bnMovePreviousItem, Me.bnSeparator, Me.bnpage, Me.lbof, Me.bntotalPages, Me.bnSeparator1, Me.bnMoveNextItem, Me.bnMoveLastItem, Me.bnSeparator2, Me.bnRefresh, Me.lbrow, Me.bnSeparator3, Me.bnrow})
         Me.bnList.Location = New System.Drawing.Point(0, 14)
-        Me.bnList.MoveFirstItem = Me.bnMoveFirstItem
-        Me.bnList.MoveLastItem = Me.bnMoveLastItem
-        Me.bnList.MoveNextItem = Me.bnMoveNextItem
-        Me.bnList.MovePreviousItem = Me.bnMovePreviousItem
         Me.bnList.Name = "bnList"
         Me.bnList.PositionItem = Me.bnpage
         Me.bnList.Size = New System.Drawing.Size(733, 25)

@@ -22,6 +22,7 @@ if ! "$pg_bin/pg_isready" -q -h 127.0.0.1 -p "$pg_port"; then
   as_pg "$pg_bin/pg_ctl" -D "$pg_data" -l "$pg_data/log" -w \
     -o "-c listen_addresses=127.0.0.1 -p $pg_port -k /tmp -c fsync=off" start >/dev/null
 fi
+export PGOPTIONS="-c client_min_messages=warning"
 psql=(psql -q -v ON_ERROR_STOP=1 -h 127.0.0.1 -p "$pg_port" -U postgres)
 "${psql[@]}" -d postgres -c "DROP DATABASE IF EXISTS td03 WITH (FORCE)" -c "CREATE DATABASE td03"
 "${psql[@]}" -d td03 -f "$root/db/td03.sql" -f "$root/stubs/seed.sql" >/dev/null
@@ -35,6 +36,6 @@ fi
 if [ "$(id -u)" = 0 ] && command -v cupsd >/dev/null; then
   pgrep -x cupsd >/dev/null || cupsd
   for _ in $(seq 50); do lpstat -r >/dev/null 2>&1 && break; sleep 0.2; done
-  lpstat -p PDF >/dev/null 2>&1 || lpadmin -p PDF -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_noopt.ppd -E
+  lpstat -p PDF >/dev/null 2>&1 || lpadmin -p PDF -v cups-pdf:/ -m lsb/usr/cups-pdf/CUPS-PDF_noopt.ppd -E 2>/dev/null
   lpadmin -d PDF
 fi

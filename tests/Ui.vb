@@ -13,6 +13,7 @@ Public Class Ui
     Private Shared ReadOnly steps As New Queue(Of KeyValuePair(Of Func(Of Form, Boolean), Action(Of Form)))
     Private Shared ReadOnly handled As New List(Of Form)
     Private Shared unexpected As String
+    Private Shared stepFailure As Exception
     Private Shared unexpectedSince As DateTime
     Public Shared ReadOnly Messages As New List(Of String)
 
@@ -42,12 +43,14 @@ Public Class Ui
                                              handled.Clear()
                                              Messages.Clear()
                                              unexpected = Nothing
+                                             stepFailure = Nothing
                                              Try
                                                  body()
                                              Catch ex As Exception
                                                  failure = ex
                                              End Try
                                          End Sub))
+        If failure Is Nothing Then failure = stepFailure
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
         Xunit.Assert.Null(unexpected)
         Xunit.Assert.Empty(steps)
@@ -103,7 +106,15 @@ Public Class Ui
         If top Is Nothing OrElse handled.Contains(top) Then Exit Sub
         If steps.Count > 0 AndAlso steps.Peek().Key.Invoke(top) Then
             handled.Add(top)
-            invoker.BeginInvoke(steps.Dequeue().Value, top)
+            Dim action As Action(Of Form) = steps.Dequeue().Value
+            invoker.BeginInvoke(New MethodInvoker(Sub()
+                                                      Try
+                                                          action(top)
+                                                      Catch ex As Exception
+                                                          stepFailure = If(stepFailure, ex)
+                                                          top.Close()
+                                                      End Try
+                                                  End Sub))
         ElseIf unexpected Is Nothing OrElse Not unexpected.StartsWith(top.Text) Then
             unexpected = top.Text & ": " & If(IsMessageBox(top), MessageText(top), top.GetType().Name)
             unexpectedSince = DateTime.Now
@@ -111,6 +122,15 @@ Public Class Ui
             top.Close()
         End If
     End Sub
+
+    ''' <summary>Lets the screen work until the condition holds, two seconds at most.</summary>
+    Public Shared Function WaitFor(ByVal condition As Func(Of Boolean)) As Boolean
+        Dim until As DateTime = DateTime.Now.AddSeconds(2)
+        Do Until condition() OrElse DateTime.Now > until
+            Pump()
+        Loop
+        Return condition()
+    End Function
 
     ''' <summary>Lets the screen handle what is queued for it.</summary>
     Public Shared Sub Pump()
