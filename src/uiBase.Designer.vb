@@ -84,7 +84,6 @@ Partial Class uiBase
         'uiBase
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
-        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.Controls.Add(Me.tbrMain)
         Me.Name = "uiBase"
         Me.Size = New System.Drawing.Size(753, 548)

@@ -80,14 +80,8 @@ Public Class RowCollection
         End Set
     End Property
 
-    Public Property DefaultSize() As Integer
-        Get
-            Return grid.View.RowTemplate.Height
-        End Get
-        Set(ByVal value As Integer)
-            grid.View.RowTemplate.Height = value
-        End Set
-    End Property
+    ' The designer's row height; the inner grid sizes its rows to its font, as Mono draws no text in a shorter row.
+    Public DefaultSize As Integer
 
     Public Function InsertNode(ByVal index As Integer, ByVal level As Integer) As Row
         Dim node As New Row With {.Level = level}
@@ -208,7 +202,6 @@ Public Class C1FlexGrid
 
     Public Sub New()
         View.Dock = DockStyle.Fill
-        View.VirtualMode = True
         View.ReadOnly = True
         View.AllowUserToAddRows = False
         View.AllowUserToDeleteRows = False
@@ -251,14 +244,17 @@ Public Class C1FlexGrid
                 value = Convert.ChangeType(value, type)
             End If
             Rows(row).Cells(col) = value
-            If row = 0 Then SyncColumn(col) Else View.Invalidate()
+            If row = 0 Then
+                SyncColumn(col)
+            ElseIf shown.Contains(row) Then
+                View(col, shown.IndexOf(row)).Value = CellText(row, col)
+            End If
         End Set
     End Property
 
     Protected Overrides Sub OnBackColorChanged(ByVal e As EventArgs)
         MyBase.OnBackColorChanged(e)
         View.BackgroundColor = BackColor
-        View.DefaultCellStyle.BackColor = BackColor
     End Sub
 
     Public Sub BeginInit() Implements ISupportInitialize.BeginInit
@@ -311,7 +307,14 @@ Public Class C1FlexGrid
                 foldedLevel = If(Rows(i).Collapsed, Rows(i).Level, Integer.MaxValue)
             End If
         Next
-        If View.Columns.Count > 0 Then View.RowCount = shown.Count
+        If View.Columns.Count > 0 Then
+            View.RowCount = shown.Count
+            For i As Integer = 0 To shown.Count - 1
+                For col As Integer = 0 To View.Columns.Count - 1
+                    View(col, i).Value = CellText(shown(i), col)
+                Next
+            Next
+        End If
         View.ClearSelection()
         View.CurrentCell = Nothing
         If shown.Contains(_row) AndAlso View.Columns.Count > 0 Then
@@ -334,27 +337,23 @@ Public Class C1FlexGrid
         Return row + 1 < Rows.Count AndAlso Rows(row + 1).Level > Rows(row).Level
     End Function
 
-    Private Sub View_CellValueNeeded(ByVal sender As Object, ByVal e As DataGridViewCellValueEventArgs) Handles View.CellValueNeeded
-        If e.RowIndex >= shown.Count Then Exit Sub
-        Dim row As Integer = shown(e.RowIndex)
-        Dim value As Object = Me(row, e.ColumnIndex)
-        If TypeOf View.Columns(e.ColumnIndex) Is DataGridViewCheckBoxColumn Then
-            e.Value = TypeOf value Is Boolean AndAlso CBool(value)
-            Exit Sub
-        End If
+    ' A cell as the grid shows it: formatted, and indented by level in the tree column.
+    Private Function CellText(ByVal row As Integer, ByVal col As Integer) As Object
+        Dim value As Object = Me(row, col)
+        If TypeOf View.Columns(col) Is DataGridViewCheckBoxColumn Then Return TypeOf value Is Boolean AndAlso CBool(value)
         Dim text As String
-        If Cols(e.ColumnIndex).Format IsNot Nothing AndAlso TypeOf value Is IFormattable Then
-            text = CType(value, IFormattable).ToString(Cols(e.ColumnIndex).Format, Nothing)
+        If Cols(col).Format IsNot Nothing AndAlso TypeOf value Is IFormattable Then
+            text = CType(value, IFormattable).ToString(Cols(col).Format, Nothing)
         ElseIf TypeOf value Is Date Then
             text = CDate(value).ToShortDateString()
         Else
             text = Convert.ToString(value)
         End If
-        If e.ColumnIndex = Tree.Column Then
+        If col = Tree.Column Then
             text = New String(" "c, Rows(row).Level * 4) & If(NodeHasChildren(row), If(Rows(row).Collapsed, "+ ", "- "), "   ") & text
         End If
-        e.Value = text
-    End Sub
+        Return text
+    End Function
 
     Private Sub View_CellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles View.CellFormatting
         If e.RowIndex < 0 OrElse e.RowIndex >= shown.Count Then Exit Sub

@@ -17,12 +17,13 @@ Module Server
     Dim Dsn As String
 
     Sub Main(ByVal args() As String)
-        ' The module's DSN setting, less the OLE DB provider name.
+        ' The module's DSN setting, less the OLE DB provider name; unpooled, as the start script may reload the database.
         Dim settings As New DataSet
         settings.ReadXml(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "TD03WS.settings.xml"))
         Dim builder As New Common.DbConnectionStringBuilder With {
             .ConnectionString = settings.Tables("tbl_MstSetting").Select("setting_name = 'DSN'")(0)("setting_value")}
         builder.Remove("Provider")
+        builder("Pooling") = False
         Dsn = builder.ConnectionString
         Dim listener As New HttpListener
         listener.Prefixes.Add("http://127.0.0.1:" & args(0) & "/")
