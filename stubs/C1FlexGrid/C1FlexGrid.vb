@@ -323,7 +323,6 @@ Public Class C1FlexGrid
             _row = 0
         End If
         syncing = False
-        View.Invalidate()
     End Sub
 
     Private Function FirstVisibleColumn() As Integer
