@@ -107,7 +107,8 @@ Partial Public Class uiBase
     ''' back. Its Binding drops the formattingEnabled its constructor is given and parses a formatted number such as
     ''' "1,500.00" with the type's converter, which refuses it. As in .NET, a row that has just been bound is neither
     ''' being edited nor changed, and a binding made with a format string is formatted and parses numbers with their
-    ''' group separators.
+    ''' group separators. Its ComboBox keeps its selected item when an empty value is shown; as in .NET, none is then
+    ''' selected.
     ''' </summary>
     Protected Overrides Sub OnLoad(ByVal e As EventArgs)
         WatchBindings(Me)
@@ -128,6 +129,13 @@ Partial Public Class uiBase
             AddHandler item.Parse, AddressOf Binding_Parse
             item.FormattingEnabled = True
         End If
+        If e.Action = System.ComponentModel.CollectionChangeAction.Add AndAlso item IsNot Nothing AndAlso TypeOf CType(sender, ControlBindingsCollection).Control Is ComboBox Then
+            AddHandler item.Format, AddressOf ComboBox_Format
+        End If
+    End Sub
+
+    Private Sub ComboBox_Format(ByVal sender As Object, ByVal e As ConvertEventArgs)
+        If Convert.ToString(e.Value) = "" Then CType(CType(sender, Binding).Control, ComboBox).SelectedIndex = -1
     End Sub
 
     Private Sub DataBindings_CollectionChanged(ByVal sender As Object, ByVal e As System.ComponentModel.CollectionChangeEventArgs)

@@ -493,9 +493,9 @@ Partial Public Class uiMstTender
         document.DocumentName = mUiName
         AddHandler document.PrintPage, AddressOf uiMstTender_PrintPage
 
-        Dim preview As New PrintPreviewDialog
-        preview.Document = document
-        preview.ShowDialog(Me)
+        Dim dialog As New PrintDialog
+        dialog.Document = document
+        If dialog.ShowDialog(Me) = DialogResult.OK Then document.Print()
         Return True
     End Function
 
@@ -834,9 +834,9 @@ Partial Public Class uiMstTender
         Dim master As Decimal
         Dim detil As Decimal
 
-        master = CDec(obj_Tender_idr.Text)
-        detil = CDec(obj_actualbudget.Text)
         Try
+            master = CDec(obj_Tender_idr.Text)
+            detil = CDec(obj_actualbudget.Text)
 
             If master > detil Then
                 Throw New Exception("Cannot Save Tender, Budget Overlimit!")

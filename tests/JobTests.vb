@@ -255,31 +255,38 @@ Public Class JobTests
                End Sub)
     End Sub
 
-    <Fact> Public Sub Print_PreviewsTheTenderAndPrintsItToPdf()
+    <Fact> Public Sub Print_PrintsTheTenderToPdfOnOkAndNothingOnCancel()
         Ui.Run(Sub()
                    Db.Tenders({"Alpha Print", 100, "P0101"})
                    Dim folder As String = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
                    Dim before As Date = Now.AddSeconds(-1)
+                   Dim jobs As Integer = Output("lpstat", "-W completed -o").Split(ChrW(10)).Length
                    Using s As New Screen
                        s.Open(0)
-                       Ui.OnForm(Of PrintPreviewDialog)(Sub(preview)
-                                                            preview.Document.Print()
-                                                            preview.Close()
-                                                        End Sub)
-                       s.Press("tbtnPrint")
-                   End Using
-                   Dim text As String = ""
-                   For wait As Integer = 1 To 100
-                       For Each pdf As IO.FileInfo In If(IO.Directory.Exists(folder), New IO.DirectoryInfo(folder).GetFiles("*.pdf"), {})
-                           If pdf.LastWriteTime >= before Then text = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf.FullName & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
+                       For Each answer As String In {"Cancel", "OK"}
+                           Ui.OnForm(Of Form)(Sub(dialog)
+                                                  Assert.Equal("Print", dialog.Text)
+                                                  Ui.Press(dialog, answer)
+                                              End Sub)
+                           s.Press("tbtnPrint")
                        Next
-                       If text.Contains("Alpha Print") Then Exit For
+                   End Using
+                   Dim printed() As IO.FileInfo = {}
+                   For wait As Integer = 1 To 100
+                       If IO.Directory.Exists(folder) Then printed = Array.FindAll(New IO.DirectoryInfo(folder).GetFiles("*.pdf"), Function(pdf) pdf.LastWriteTime >= before)
+                       If printed.Length > 0 AndAlso Output("lpstat", "-o") = "" Then Exit For
                        Threading.Thread.Sleep(100)
                    Next
+                   Assert.Equal(jobs + 1, Output("lpstat", "-W completed -o").Split(ChrW(10)).Length)
+                   Dim text As String = Output("pdftotext", """" & printed(0).FullName & """ -")
                    Assert.Contains("Alpha Print", text)
                    Assert.Contains("P0101 Struktur Bangunan", text)
                End Sub)
     End Sub
+
+    Private Shared Function Output(ByVal command As String, ByVal arguments As String) As String
+        Return Process.Start(New ProcessStartInfo(command, arguments) With {.UseShellExecute = False, .RedirectStandardOutput = True}).StandardOutput.ReadToEnd()
+    End Function
 
     <Fact> Public Sub Rekanan_ReturnsTheProjectRowsAsLinesOfTheChosenPartner()
         Ui.Run(Sub()

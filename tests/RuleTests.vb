@@ -5,14 +5,15 @@ Imports TD03WS.DIALOG
 Public Class RuleTests
 
     <Theory>
-    <InlineData("150000000.01", "Cannot Save Tender, Budget Overlimit!", 0)>
-    <InlineData("150000000", "Data Saved", 1)>
-    Public Sub Save_RefusesAnIdrOverTheActualBudget(ByVal idr As String, ByVal message As String, ByVal saved As Integer)
+    <InlineData(2, "150000000.01", "Cannot Save Tender, Budget Overlimit!", 0)>
+    <InlineData(2, "150000000", "Data Saved", 1)>
+    <InlineData(-1, "1", "Conversion from string """" to type 'Decimal' is not valid.", 0)>
+    Public Sub Save_RefusesAnIdrOverTheActualBudgetOrWithoutABudget(ByVal budgetRow As Integer, ByVal idr As String, ByVal message As String, ByVal saved As Integer)
         Ui.Run(Sub()
                    Db.Tenders()
                    Using s As New Screen
                        s.Press("tbtnNew")
-                       s.ChooseBudget(2)
+                       If budgetRow >= 0 Then s.ChooseBudget(budgetRow)
                        s.Type("obj_Tender_idr", idr)
                        Ui.OnMessage("OK")
                        s.Press("tbtnSave")
@@ -131,6 +132,23 @@ Public Class RuleTests
                        s.Click("btnBudget")
                        Assert.Equal("Budget yang harus dipilih satu saja!!", Ui.Messages(0))
                        Assert.Equal("", s.Text("obj_Project_id"))
+                   End Using
+               End Sub)
+    End Sub
+
+    <Fact> Public Sub Budget_ChosenForTheNextTender_KeepsItsStrukturunit()
+        Ui.Run(Sub()
+                   Db.Tenders()
+                   Using s As New Screen
+                       For Each name As String In {"First", "Second"}
+                           s.Press("tbtnNew")
+                           s.ChooseBudget(2)
+                           Assert.Equal("SU03", s.Text("obj_strukturunit_id"))
+                           s.Type("obj_Tender_name", name)
+                           Ui.OnMessage("OK")
+                           s.Press("tbtnSave")
+                       Next
+                       Assert.Equal("First SU03,Second SU03", Db.Scalar("SELECT string_agg(tender_name || ' ' || strukturunit_id, ',' ORDER BY tender_id) FROM mst_tender"))
                    End Using
                End Sub)
     End Sub
