@@ -125,13 +125,12 @@ Partial Public Class uiBase
 
     Private Sub DataBindings_CollectionChanging(ByVal sender As Object, ByVal e As System.ComponentModel.CollectionChangeEventArgs)
         Dim item As Binding = TryCast(e.Element, Binding)
-        If e.Action = System.ComponentModel.CollectionChangeAction.Add AndAlso item IsNot Nothing AndAlso item.FormatString <> "" AndAlso Not item.FormattingEnabled Then
+        If e.Action <> System.ComponentModel.CollectionChangeAction.Add OrElse item Is Nothing Then Exit Sub
+        If item.FormatString <> "" AndAlso Not item.FormattingEnabled Then
             AddHandler item.Parse, AddressOf Binding_Parse
             item.FormattingEnabled = True
         End If
-        If e.Action = System.ComponentModel.CollectionChangeAction.Add AndAlso item IsNot Nothing AndAlso TypeOf CType(sender, ControlBindingsCollection).Control Is ComboBox Then
-            AddHandler item.Format, AddressOf ComboBox_Format
-        End If
+        If TypeOf CType(sender, ControlBindingsCollection).Control Is ComboBox Then AddHandler item.Format, AddressOf ComboBox_Format
     End Sub
 
     Private Sub ComboBox_Format(ByVal sender As Object, ByVal e As ConvertEventArgs)
