@@ -314,10 +314,9 @@ Partial Public Class dlgRekanan
             ' Only the message of the original exception is kept in the new one. Its type and
             ' stack trace are dropped.
             Throw New Exception("dlgRekanan: uiMstBgtProject_ViewRow()" & vbNewLine & ex.Message)
+        Finally
+            dbConn.Close()
         End Try
-
-        ' The connection is closed here only when the Try block finished without an exception.
-        dbConn.Close()
     End Function
 
     ''' <summary>
@@ -337,10 +336,10 @@ Partial Public Class dlgRekanan
         For i = 0 To dgvProject.Rows.Count - 1
             myDataRow = tbl_MstTenderdetil.NewRow
             myDataRow.Item("project_id") = clsUtil.IsDbNull(dgvProject.Rows(i).Cells("project_id").Value, "")
-            myDataRow.Item("tenderdetil_qty") = clsUtil.IsDbNull(dgvProject.Rows(i).Cells("project_qty").Value, "")
-            myDataRow.Item("tenderdetil_idr") = clsUtil.IsDbNull(dgvProject.Rows(i).Cells("project_idr").Value, "")
-            myDataRow.Item("tenderdetil_foreign") = clsUtil.IsDbNull(dgvProject.Rows(i).Cells("project_foreign").Value, "")
-            myDataRow.Item("tenderdetil_foreignrate") = clsUtil.IsDbNull(dgvProject.Rows(i).Cells("project_foreignrate").Value, "")
+            myDataRow.Item("tenderdetil_qty") = clsUtil.IsDbNull(dgvProject.Rows(i).Cells("project_qty").Value, 0)
+            myDataRow.Item("tenderdetil_idr") = clsUtil.IsDbNull(dgvProject.Rows(i).Cells("project_idr").Value, 0)
+            myDataRow.Item("tenderdetil_foreign") = clsUtil.IsDbNull(dgvProject.Rows(i).Cells("project_foreign").Value, 0)
+            myDataRow.Item("tenderdetil_foreignrate") = clsUtil.IsDbNull(dgvProject.Rows(i).Cells("project_foreignrate").Value, 0)
             myDataRow.Item("currency_id") = clsUtil.IsDbNull(dgvProject.Rows(i).Cells("currency_id").Value, "")
             ' The same partner id goes on every line. If no partner was picked, the textbox is
             ' empty and so is rekanan_id.
@@ -362,7 +361,7 @@ Partial Public Class dlgRekanan
     'Form handling
     Private Sub dlgRekanan_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         ' A new connection is made for each load. dlgProject_ViewRow opens it and closes it after
-        ' a successful fill.
+        ' the fill.
         Dim dbConn As New OleDb.OleDbConnection(DSN)
         InitLayoutUI()
         ' The budget_id passed here is a single space. The query does not use it.
@@ -386,7 +385,7 @@ Partial Public Class dlgRekanan
             dlg.dlgSetStoreProcedure(storeprocedure)
             dlg.dlgSetCriteria(criteria)
             dlg.dlgSetFormatString(formatstring)
-            ' Any exception thrown while the lookup is open is caught below and reported only as
+            ' Any exception thrown while the lookup is open is caught below, shown and reported as
             ' False.
             ResultObj = dlg.OpenDialog(Me, Me.frmUI, Me._CHANNEL)
             If Not ResultObj Is Nothing Then
@@ -400,6 +399,7 @@ Partial Public Class dlgRekanan
                 Return False
             End If
         Catch ex As Exception
+            MessageBox.Show(ex.Message, mUiName, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
         End Try
     End Function

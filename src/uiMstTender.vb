@@ -1045,7 +1045,7 @@ Partial Public Class uiMstTender
 
 
         Catch Ex As Exception
-
+            MessageBox.Show(Ex.Message, mUiName, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub

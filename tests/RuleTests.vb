@@ -112,14 +112,28 @@ Public Class RuleTests
                End Sub)
     End Sub
 
-    <Fact> Public Sub BudgetOk_OnTheCaptionRow_AsksForABudget()
+    <Theory>
+    <InlineData(-1, "Budget yang harus dipilih satu saja!!")>
+    <InlineData(2, "42883: function bgt03_mstproject_selectforactualbudget")>
+    Public Sub BudgetOk_WithoutASelectedRowOrItsActualBudget_StaysOpen(ByVal treeRow As Integer, ByVal message As String)
         Ui.Run(Sub()
                    Using s As New Screen
                        s.Press("tbtnNew")
                        Ui.OnForm(Of dlgSelect_Budget)(Sub(dialog)
                                                           Ui.Press(dialog, "...")
                                                           Ui.Press(dialog, "Load Budget")
-                                                          Ui.Press(dialog, "Ok")
+                                                          If treeRow < 0 Then
+                                                              Ui.Press(dialog, "Ok")
+                                                          Else
+                                                              Dim tree As DataGridView = Ui.Find(Of Control)(dialog, "DgvMstProject").Controls(0)
+                                                              tree.CurrentCell = tree(0, treeRow)
+                                                              Db.Scalar("ALTER FUNCTION bgt03_mstproject_selectforactualbudget(text) RENAME TO actualbudget_offline")
+                                                              Try
+                                                                  Ui.Press(dialog, "Ok")
+                                                              Finally
+                                                                  Db.Scalar("ALTER FUNCTION actualbudget_offline(text) RENAME TO bgt03_mstproject_selectforactualbudget")
+                                                              End Try
+                                                          End If
                                                           Assert.True(dialog.Visible)
                                                           Ui.Press(dialog, "Cancel")
                                                       End Sub)
@@ -130,7 +144,7 @@ Public Class RuleTests
                                                        End Sub)
                        Ui.OnMessage("OK")
                        s.Click("btnBudget")
-                       Assert.Equal("Budget yang harus dipilih satu saja!!", Ui.Messages(0))
+                       Assert.StartsWith(message, Ui.Messages(0))
                        Assert.Equal("", s.Text("obj_Project_id"))
                    End Using
                End Sub)

@@ -126,12 +126,12 @@ Public Class dlgSelect_Budget
         Dim project_id As String = ""
         project_id = DgvMstProject(DgvMstProject.Row, 0)
         Try
-            ' Exceptions from the fill are swallowed, so the accept step goes on with whatever
-            ' tbl_budget holds.
+            ' A failed fill is shown and gives False, so the accept step does not go on with
+            ' whatever tbl_budget holds.
             frmUI.DataFill(tbl_budget, "bgt03_MstProject_SelectForActualBudget", project_id)
-
+            Return True
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Function
@@ -174,7 +174,7 @@ Public Class dlgSelect_Budget
         DgvMstProject(row, 22) = drow("strukturunit_id")
         DgvMstProject(row, 23) = drow("channel_id")
         DgvMstProject(row, 24) = level
-        DgvMstProject(DgvMstProject.Row, 25) = ""
+        DgvMstProject(row, 25) = ""
 
     End Function
     ''' <summary>
@@ -232,10 +232,9 @@ Public Class dlgSelect_Budget
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
 
-        ' Row 0 is the caption row, so a budget line must be selected before accepting.
-        If DgvMstProject.Row <> 0 Then
-            ActualBudget()
-            dlgSelectBudget_Accept()
+        ' Row 0 is the caption row and -1 is no selection, so a budget line must be selected before accepting.
+        If DgvMstProject.Row > 0 Then
+            If ActualBudget() Then dlgSelectBudget_Accept()
 
         Else
             MessageBox.Show("Budget yang harus dipilih satu saja!!", "Selected Budget", MessageBoxButtons.OK, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
@@ -403,6 +402,7 @@ Public Class dlgSelect_Budget
             dview = tbl_MstProject.DefaultView
             ' Row 0 is the caption row, so data starts at row 1.
             row = 1
+            lastlevelselected = 0
             For i As Integer = 0 To dview.Count - 1
 
                 drow = dview(i).Row
@@ -430,7 +430,7 @@ Public Class dlgSelect_Budget
                 recursive(dview(i)("project_id"), tbl_MstProject, 0)
             Next
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 

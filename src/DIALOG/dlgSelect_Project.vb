@@ -116,7 +116,7 @@ Public Class dlgSelect_Project
             frmUI.DataFill(tbl_Project, "bgt03_MstProject_Select", strFilter, _CHANNEL)
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
         ' If DataFill throws, the table keeps its previous rows and is rebound as is.
@@ -151,8 +151,7 @@ Public Class dlgSelect_Project
 
             With Me.DgvProject
                 For row As Integer = 0 To .Rows.Count - 1
-                    ' An unset cell reads as False. If no row is ticked, empty id and name are
-                    ' still returned.
+                    ' An unset cell reads as False. If no row is ticked, Nothing is returned.
                     If .Rows(row).Cells("check").Value Then
 
                         strId = clsUtil.IsDbNull(.Rows(row).Cells("project_id").Value, "")
@@ -167,7 +166,7 @@ Public Class dlgSelect_Project
             col.Add(strId, "project_id")
             col.Add(strName, "project_name")
 
-            RetObj = col
+            If strId <> "" Then RetObj = col
             Me.Close()
 
         End If

@@ -191,7 +191,7 @@ Public Class C1FlexGrid
     Friend WithEvents View As New DataGridView
     Private ReadOnly shown As New List(Of Integer)
     Private syncing As Boolean
-    Private _row As Integer
+    Private _row As Integer = -1
 
     Public ReadOnly Rows As RowCollection
     Public ReadOnly Cols As ColumnCollection
@@ -215,7 +215,7 @@ Public Class C1FlexGrid
         Rows.Count = 1
     End Sub
 
-    ''' <summary>The selected row; 0, the caption row, while no row is selected.</summary>
+    ''' <summary>The selected row; -1 while no row is selected.</summary>
     Public ReadOnly Property Row() As Integer
         Get
             Return _row
@@ -320,7 +320,7 @@ Public Class C1FlexGrid
         If shown.Contains(_row) AndAlso View.Columns.Count > 0 Then
             View.CurrentCell = View(FirstVisibleColumn(), shown.IndexOf(_row))
         Else
-            _row = 0
+            _row = -1
         End If
         syncing = False
     End Sub
