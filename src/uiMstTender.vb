@@ -535,12 +535,12 @@ Partial Public Class uiMstTender
     End Function
 
     Private Function uiMstTender_DeleteRow(ByVal rowIndex As Integer) As Boolean
-        Dim AutoGenID As String
-        AutoGenID = Me.DgvMstTender.Rows(rowIndex).Cells("tender_id").Value
+        Dim tender_id As String
+        tender_id = Me.DgvMstTender.Rows(rowIndex).Cells("tender_id").Value
 
         Try
 
-            wsDataset.uiMstTender_DeleteRow(AutoGenID, UserName, UserNameWeb, UserPassword)
+            wsDataset.uiMstTender_DeleteRow(tender_id, UserName, UserNameWeb, UserPassword)
 
             If Me.DgvMstTender.Rows.Count > 1 Then
                 Dim targetPos As Integer
@@ -578,23 +578,23 @@ Partial Public Class uiMstTender
     Private Function uiMstTender_OpenRow(ByVal rowIndex As Integer) As Boolean
         '---------------------------------------------------------------------
         ' Description : Function To Open Selected Row
-        Dim AutoGenID1 As String = _CHANNEL
-        Dim AutoGenID2 As String = Me.DgvMstTender.Rows(rowIndex).Cells("tender_id").Value
+        Dim channel_id As String = _CHANNEL
+        Dim tender_id As String = Me.DgvMstTender.Rows(rowIndex).Cells("tender_id").Value
 
         Me.Cursor = Cursors.WaitCursor
 
-        RaiseEvent FormBeforeOpenRow(AutoGenID2)
+        RaiseEvent FormBeforeOpenRow(tender_id)
 
         Try
 
-            uiMstTender_OpenRowMaster(AutoGenID1, AutoGenID2)
+            uiMstTender_OpenRowMaster(channel_id, tender_id)
 
         Catch eLoad As Exception
             MessageBox.Show(eLoad.Message, "Master Tender: uiMstTender_OpenRow()", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
 
         End Try
-        RaiseEvent FormAfterOpenRow(AutoGenID2)
+        RaiseEvent FormAfterOpenRow(tender_id)
         Me.Cursor = Cursors.Arrow
         Return True
     End Function
