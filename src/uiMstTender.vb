@@ -339,7 +339,6 @@ Partial Public Class uiMstTender
     Private Function uiMstTender_Save() As Boolean
 
         Dim tbl_DataSet As New DataSet
-        Dim intCount As Integer
         Dim intMasterIdx As Integer
         Dim objMasterTbl As DataTable
         Dim objMasterTblRowState As DataRowState
@@ -348,7 +347,6 @@ Partial Public Class uiMstTender
         Dim FormSaveResult As uiBase.FormSaveResult
 
         Dim objMasterId As New Object
-        intCount = 0
 
         Me.Cursor = Cursors.WaitCursor
 
@@ -740,7 +738,6 @@ Partial Public Class uiMstTender
         End If
 
         Dim tbl_DataSet As New DataSet
-        Dim intCount As Integer = 0
         Dim intMasterIdx As Integer
         Dim objMasterTbl As DataTable
         Dim objMasterTblRowState As DataRowState
@@ -882,17 +879,14 @@ Partial Public Class uiMstTender
     End Function
 
     Private Function Open_Budget(ByRef budget_id As String) As Object 'Collection
-        Dim RetBudget As String
         Dim dlgBudget As New TD03WS.DIALOG.dlgSelect_Budget(DSN)
-
-        RetBudget = budget_id
 
         dlgBudget.ShowInTaskbar = False
         dlgBudget.StartPosition = FormStartPosition.CenterParent
         dlgBudget.MinimizeBox = False
         dlgBudget.MaximizeBox = False
         dlgBudget.dlgSetDataRequirement(budget_id, _CHANNEL)
-        Return CType(dlgBudget.OpenDialog(Me, Me, _CHANNEL), Object)
+        Return dlgBudget.OpenDialog(Me, Me, _CHANNEL)
 
     End Function
 #End Region
@@ -900,10 +894,7 @@ Partial Public Class uiMstTender
 #Region "Business Logic"
 
     Private Function IDR_Calculate(ByVal foreign As Decimal, ByVal rate As Decimal) As Decimal
-        Dim result As Decimal
-
-        result = foreign * rate
-        Return result
+        Return foreign * rate
 
     End Function
 
@@ -914,7 +905,7 @@ Partial Public Class uiMstTender
                 If (.Text) IsNot Nothing Then
 
 
-                    curr = .Text.ToString
+                    curr = .Text
                     If Not (curr = "System.Data.DataRowView") Then
                         If curr = GetSetting("currency_id") Then
                             obj_Tender_idr.ReadOnly = False
@@ -980,8 +971,6 @@ Partial Public Class uiMstTender
     Private Sub uiMstTender_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
-        Dim Strct_Unit As New ComboBox
-        Dim Rekanan As New ComboBox
         Dim Parameter As New Collection
         Try
             If Not (Browser Is Nothing) Then
