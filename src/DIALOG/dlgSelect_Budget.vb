@@ -182,9 +182,7 @@ Public Class dlgSelect_Budget
     ''' the parent. It relies on the shared row cursor pointing at the next free grid row.
     ''' </summary>
     Private Function recursive(ByVal parent As String, ByVal tbl As DataTable, ByVal level As Integer) As Boolean
-        Dim temp As String = ""
         Dim l_value As Integer = 0
-        Dim l_node As New TreeNode
 
         tbl.DefaultView.RowFilter = "project_parent='" & parent & "' "
         Dim dview As DataView = tbl.DefaultView
@@ -382,7 +380,7 @@ Public Class dlgSelect_Budget
     Private Sub btnLoadBudget_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLoadBudget.Click
         Dim Project_path As String = ""
         Dim drow As DataRow
-        Dim dview As New DataView
+        Dim dview As DataView
         format_DgvTree()
         tbl_MstProject.Clear()
         ' This filter selects the chosen project and every row whose path starts with its id. For

@@ -110,7 +110,7 @@ Public Class dlgSelect_Project
 
         Dim strFilter As String = ""
         ' Only top-level projects, those whose parent is '0', are listed.
-        strFilter = String.Format("project_parent = '0'")
+        strFilter = "project_parent = '0'"
 
         Try
             frmUI.DataFill(tbl_Project, "bgt03_MstProject_Select", strFilter, _CHANNEL)
